@@ -36,7 +36,7 @@ Public Class frmChooseSubject
         Exit Sub
 
 Err_handler:
-        ElnetoShared.CYSUtil.YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, m_section & "." & "cboSubject_Close")
+        SperryShared.CYSUtil.YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, m_section & "." & "cboSubject_Close")
 
     End Sub
 

@@ -1,6 +1,6 @@
-Imports ElnetoInterfaceEngine
-Imports ElnetoShared
-Imports ElnetoShared.CYSUtil
+Imports SperryInterfaceEngine
+Imports SperryShared
+Imports SperryShared.CYSUtil
 Imports Microsoft.Office.Interop
 
 Partial Public Class UC1
