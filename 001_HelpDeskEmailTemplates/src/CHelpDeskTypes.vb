@@ -33,7 +33,7 @@ Public Class CHelpDeskTypes
 
         'fetch settings
         Dim DataSource As String
-        DataSource = strFile
+        DataSource = GetSetting(CYSUtil.YSUtil_GetAppTitle, m_section, "SubjectsXMLFile", strFile)
 
         If DataSource <> "" Then
             'read the XML

@@ -1,0 +1,50 @@
+' Stand-in for the add-in engine, which can't be had here. It does the engine's part and no more:
+' starts the module by its ProgId, gives it an explorer window for its button, and logs for it.
+Imports Microsoft.Office.Interop
+Imports SperryInterfaceEngine
+Imports SperryShared
+
+Public Class Engine
+    Implements IEngineAPI
+
+    Public ReadOnly TheModule As IModuleAPI
+    Public Explorer As Outlook.Explorer
+
+    Public Shared Sub Main()
+        Application.Run(New Engine().OpenExplorer())
+    End Sub
+
+    Public Sub New()
+        TheModule = CType(CreateObject("CHelpDeskEmailTemplates_NET.CHelpDeskEmailTemplates"), IModuleAPI)
+        TheModule.YSStartup(Me)
+    End Sub
+
+    Public ReadOnly Property olApp As Outlook.Application = New Outlook.Application Implements IEngineAPI.olApp
+
+    ''' <summary>Opens an explorer window for the module; closing it shuts the module down.</summary>
+    Public Function OpenExplorer() As Outlook.Explorer
+        Explorer = New Outlook.Explorer With {.Text = TheModule.FriendlyName & " " & TheModule.Version, .Width = 480, .Height = 200}
+        Explorer.Controls.Add(New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown})
+        TheModule.YSExplorerOpen(Explorer)
+        AddHandler Explorer.FormClosed, Sub()
+                                            TheModule.YSExplorerClose(Explorer)
+                                            TheModule.YSShutdown()
+                                        End Sub
+        Return Explorer
+    End Function
+
+    ''' <summary>Puts the button, under a label with the section's TabName setting, on the explorer.</summary>
+    Public Sub YSAddButtonExplorer(ByVal theModule As IModuleAPI, ByVal buttonId As Integer, ByVal faceId As Integer, ByVal toolTip As String, ByVal beginGroup As Boolean, ByVal explorer As Outlook.Explorer, ByVal section As String, ByVal caption As String) Implements IEngineAPI.YSAddButtonExplorer
+        Dim bar As Control = explorer.Controls(0)
+        bar.Controls.Add(New Label With {.Text = GetSetting(CYSUtil.YSUtil_GetAppTitle, section, "TabName", "Help Desk"), .AutoSize = True})
+        Dim button As New Button With {.Text = caption, .AutoSize = True}
+        AddHandler button.Click, Sub() theModule.YSButtonAction(buttonId, False)
+        bar.Controls.Add(button)
+    End Sub
+
+    Public Sub WriteToLog(ByVal theModule As IModuleAPI, ByVal functionName As String, ByVal msg As String) Implements IEngineAPI.WriteToLog
+        Dim log As New CLog
+        log.SaveMessage(theModule.RegistryName, functionName, msg)
+    End Sub
+
+End Class

@@ -1,0 +1,67 @@
+Imports System.IO
+Imports SperryShared
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What the tests share: each starts with no settings of the module's section and ends with its
+''' windows closed, and the dialogs that a job opens are answered from the test.
+''' </summary>
+Public MustInherit Class JobTest
+    Implements IDisposable
+
+    Protected Const Section As String = "HelpDeskEmailTemplates"
+    Protected Shared ReadOnly Title As String = CYSUtil.YSUtil_GetAppTitle()
+    Protected Shared ReadOnly SubjectsCopy As String = CYSUtil.YSUtil_GetAppDataFolder() & "HelpDeskEmailSubjects.xml"
+    Private ReadOnly m_timers As New List(Of Timer)
+
+    Protected Sub New()
+        ClearSettings()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_timers.ForEach(Sub(timer) timer.Dispose())
+        For Each open As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+            open.Close()
+        Next
+        ClearSettings()
+    End Sub
+
+    Private Shared Sub ClearSettings()
+        If GetAllSettings(Title, Section) IsNot Nothing Then DeleteSetting(Title, Section)
+    End Sub
+
+    ''' <summary>Answers the modal dialogs that open next, in turn.</summary>
+    Protected Sub Answer(ParamArray answers() As Action(Of Form))
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 100}
+        m_timers.Add(timer)
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(open) open.Modal AndAlso Not answered.Contains(open))
+                                   If dialog Is Nothing Then Return
+                                   answered.Add(dialog)
+                                   If pending.Count = 1 Then timer.Stop()
+                                   pending.Dequeue()(dialog)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>What the mails that the action displays write to standard output.</summary>
+    Protected Shared Function MailsDisplayedBy(ByVal action As Action) As String
+        Dim out As TextWriter = Console.Out
+        Dim written As New StringWriter
+        Console.SetOut(written)
+        Try
+            action()
+        Finally
+            Console.SetOut(out)
+        End Try
+        Return written.ToString()
+    End Function
+
+    Protected Shared Function ButtonOn(ByVal window As Control, ByVal caption As String) As Button
+        Return window.Controls(0).Controls.OfType(Of Button).Single(Function(button) button.Text = caption)
+    End Function
+
+End Class
