@@ -1,5 +1,6 @@
 ' Stand-in for the add-in engine, which can't be had here. It does the engine's part and no more:
-' starts the module by its ProgId, gives it an explorer window for its button, and logs for it.
+' starts the module by its ProgId, gives it an explorer window for its button, logs for it, and hosts
+' its property page in an options dialog.
 Imports Microsoft.Office.Interop
 Imports SperryInterfaceEngine
 Imports SperryShared
@@ -26,6 +27,9 @@ Public Class Engine
         Explorer = New Outlook.Explorer With {.Text = TheModule.FriendlyName & " " & TheModule.Version, .Width = 480, .Height = 200}
         Explorer.Controls.Add(New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown})
         TheModule.YSExplorerOpen(Explorer)
+        Dim options As New Button With {.Text = "Options...", .AutoSize = True}
+        AddHandler options.Click, Sub() Call New OptionsDialog(Me).ShowDialog()
+        Explorer.Controls(0).Controls.Add(options)
         AddHandler Explorer.FormClosed, Sub()
                                             TheModule.YSExplorerClose(Explorer)
                                             TheModule.YSShutdown()

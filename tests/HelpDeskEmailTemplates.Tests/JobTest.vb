@@ -1,11 +1,13 @@
 Imports System.IO
+Imports System.Reflection
 Imports SperryShared
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' What the tests share: each starts with no settings of the module's section and ends with its
-''' windows closed, and the dialogs that a job opens are answered from the test.
+''' What the tests share: each starts with no settings of the module's section and no copy of the
+''' subjects file, and ends with its windows closed; the dialogs that a job opens are answered from
+''' the test.
 ''' </summary>
 Public MustInherit Class JobTest
     Implements IDisposable
@@ -17,6 +19,7 @@ Public MustInherit Class JobTest
 
     Protected Sub New()
         ClearSettings()
+        File.Delete(SubjectsCopy)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -45,6 +48,24 @@ Public MustInherit Class JobTest
                                    pending.Dequeue()(dialog)
                                End Sub
         timer.Start()
+    End Sub
+
+    ''' <summary>Answers each of the next dialogs by closing it; the list gets their titles.</summary>
+    Protected Function TitlesOfNext(ByVal count As Integer) As List(Of String)
+        Dim titles As New List(Of String)
+        Dim noteTitle As Action(Of Form) = Sub(box)
+                                               titles.Add(box.Text)
+                                               box.Close()
+                                           End Sub
+        Answer(Enumerable.Repeat(noteTitle, count).ToArray())
+        Return titles
+    End Function
+
+    ''' <summary>Chooses a row of a frmChooseSubject list as its user does: the list closes on it.</summary>
+    Protected Shared Sub Choose(ByVal dialog As Form, ByVal comboName As String, ByVal row As String)
+        Dim combo As ComboBox = CType(dialog.Controls(comboName), ComboBox)
+        combo.SelectedIndex = combo.Items.IndexOf(row)
+        GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
     End Sub
 
     ''' <summary>What the mails that the action displays write to standard output.</summary>

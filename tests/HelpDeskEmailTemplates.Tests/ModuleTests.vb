@@ -1,17 +1,10 @@
 Imports System.IO
-Imports System.Reflection
 Imports HelpDeskEmailTemplates
 Imports SperryEngine
 
 ''' <summary>Jobs 1 to 6: the module as the engine stand-in starts and drives it.</summary>
 Public Class ModuleTests
     Inherits JobTest
-
-    Private Shared Sub Choose(ByVal dialog As Form, ByVal comboName As String, ByVal row As String)
-        Dim combo As ComboBox = CType(dialog.Controls(comboName), ComboBox)
-        combo.SelectedIndex = combo.Items.IndexOf(row)
-        GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
-    End Sub
 
     Private Shared Function OpenExplorer(ByVal engine As Engine) As Form
         Dim explorer As Form = engine.OpenExplorer()
@@ -30,7 +23,6 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub ExplorerOpenCopiesTheSubjectsOnlyWhenMissingAndAddsTheNamedButton()
-        File.Delete(SubjectsCopy)
         OpenExplorer(New Engine())
         Assert.Equal(File.ReadAllText("HelpDeskEmailSubjects.xml"), File.ReadAllText(SubjectsCopy))
 
@@ -45,22 +37,15 @@ Public Class ModuleTests
     <Fact>
     Public Sub ExplorerOpenReportsASubjectsFileThatDoesNotParse()
         File.WriteAllText(SubjectsCopy, "<AvailableSubjectsList><Subject>")
-        Dim titles As New List(Of String)
-        Dim noteTitle As Action(Of Form) = Sub(box)
-                                               titles.Add(box.Text)
-                                               box.Close()
-                                           End Sub
-        Answer(noteTitle, noteTitle)
+        Dim titles As List(Of String) = TitlesOfNext(2)
 
         OpenExplorer(New Engine())
 
-        File.Delete(SubjectsCopy)
         Assert.Equal({"Help Desk Email Templates", "HelpDeskEmailTemplates.EnsureDefaultSettings"}, titles)
     End Sub
 
     <Fact>
     Public Sub CreateTicketDisplaysAMailToEmailToWithTheChosenSubject()
-        File.Delete(SubjectsCopy)
         SaveSetting(Title, Section, "EmailTo", "helpdesk@example.org")
         Dim explorer As Form = OpenExplorer(New Engine())
         Dim okAfterCategory As Boolean
