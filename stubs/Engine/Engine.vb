@@ -9,7 +9,6 @@ Public Class Engine
     Implements IEngineAPI
 
     Public ReadOnly TheModule As IModuleAPI
-    Public Explorer As Outlook.Explorer
 
     Public Shared Sub Main()
         Application.Run(New Engine().OpenExplorer())
@@ -24,17 +23,17 @@ Public Class Engine
 
     ''' <summary>Opens an explorer window for the module; closing it shuts the module down.</summary>
     Public Function OpenExplorer() As Outlook.Explorer
-        Explorer = New Outlook.Explorer With {.Text = TheModule.FriendlyName & " " & TheModule.Version, .Width = 480, .Height = 200}
-        Explorer.Controls.Add(New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown})
-        TheModule.YSExplorerOpen(Explorer)
+        Dim explorer As New Outlook.Explorer With {.Text = TheModule.FriendlyName & " " & TheModule.Version, .Width = 480, .Height = 200}
+        explorer.Controls.Add(New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown})
+        TheModule.YSExplorerOpen(explorer)
         Dim options As New Button With {.Text = "Options...", .AutoSize = True}
         AddHandler options.Click, Sub() Call New OptionsDialog(Me).ShowDialog()
-        Explorer.Controls(0).Controls.Add(options)
-        AddHandler Explorer.FormClosed, Sub()
-                                            TheModule.YSExplorerClose(Explorer)
+        explorer.Controls(0).Controls.Add(options)
+        AddHandler explorer.FormClosed, Sub()
+                                            TheModule.YSExplorerClose(explorer)
                                             TheModule.YSShutdown()
                                         End Sub
-        Return Explorer
+        Return explorer
     End Function
 
     ''' <summary>Puts the button, under a label with the section's TabName setting, on the explorer.</summary>

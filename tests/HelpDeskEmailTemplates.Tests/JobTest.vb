@@ -81,6 +81,13 @@ Public MustInherit Class JobTest
         Return written.ToString()
     End Function
 
+    ''' <summary>Opens an explorer window of the engine and shows it, so that its buttons can be clicked.</summary>
+    Protected Shared Function OpenExplorer(ByVal engine As SperryEngine.Engine) As Form
+        Dim explorer As Form = engine.OpenExplorer()
+        explorer.Show()
+        Return explorer
+    End Function
+
     Protected Shared Function ButtonOn(ByVal window As Control, ByVal caption As String) As Button
         Return window.Controls(0).Controls.OfType(Of Button).Single(Function(button) button.Text = caption)
     End Function

@@ -6,12 +6,6 @@ Imports SperryEngine
 Public Class ModuleTests
     Inherits JobTest
 
-    Private Shared Function OpenExplorer(ByVal engine As Engine) As Form
-        Dim explorer As Form = engine.OpenExplorer()
-        explorer.Show()
-        Return explorer
-    End Function
-
     <Fact>
     Public Sub StartupSavesTheAddInIdAndAnswersTheEngine()
         Dim engine As New Engine()

@@ -139,8 +139,7 @@ Public Class PageTests
         Dim dialog As OptionsDialog = OpenOptions()
         Find(dialog, "txtEmailTo").Text = "helpdesk@example.org"
         CType(Find(dialog, "cmdOK"), Button).PerformClick()
-        Dim explorer As Form = m_engine.OpenExplorer()
-        explorer.Show()
+        Dim explorer As Form = OpenExplorer(m_engine)
         Answer(Sub(choice)
                    Choose(choice, "cboSubject", "Password reset")
                    CType(choice.Controls("cmdOK"), Button).PerformClick()
