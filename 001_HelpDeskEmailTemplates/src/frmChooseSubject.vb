@@ -87,6 +87,7 @@ Err_handler:
 
             End If
 
+            cmdOK.Enabled = False
             cboSubtype.Enabled = True
 
             For subtype = 1 To selections.Count
@@ -116,7 +117,7 @@ Err_handler:
         ' Categories depend on the subtype, so the old list is dropped on every close.
         cboCategory.ClearItems()
 
-        If cboSubtype.Text <> "" Then
+        If cboSubtype.Text <> "Choose Subtype" Then
 
             selections = m_helpDeskTypes.GetCategories(cboSubject.Text, cboSubtype.Text)
 

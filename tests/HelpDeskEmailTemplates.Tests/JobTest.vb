@@ -61,10 +61,13 @@ Public MustInherit Class JobTest
         Return titles
     End Function
 
-    ''' <summary>Chooses a row of a frmChooseSubject list as its user does: the list closes on it.</summary>
+    ''' <summary>
+    ''' Chooses a row of a frmChooseSubject list as its user does: the list closes on it. With no row,
+    ''' the list is opened and closed without a choice.
+    ''' </summary>
     Protected Shared Sub Choose(ByVal dialog As Form, ByVal comboName As String, ByVal row As String)
         Dim combo As ComboBox = CType(dialog.Controls(comboName), ComboBox)
-        combo.SelectedIndex = combo.Items.IndexOf(row)
+        If row IsNot Nothing Then combo.SelectedIndex = combo.Items.IndexOf(row)
         GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
     End Sub
 

@@ -71,6 +71,26 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
+    Public Sub OkWaitsForASubtypeWhereTheChosenSubjectHasSubtypes()
+        Dim explorer As Form = OpenExplorer(New Engine())
+        Dim okStates As New List(Of Boolean)
+        Answer(Sub(dialog)
+                   Dim ok As Button = CType(dialog.Controls("cmdOK"), Button)
+                   Choose(dialog, "cboSubject", "Password reset")
+                   okStates.Add(ok.Enabled)
+                   Choose(dialog, "cboSubject", "Software")
+                   okStates.Add(ok.Enabled)
+                   Choose(dialog, "cboSubtype", Nothing)
+                   okStates.Add(ok.Enabled Or dialog.Controls("cboCategory").Enabled)
+                   CType(dialog.Controls("cmdCancel"), Button).PerformClick()
+               End Sub)
+
+        ButtonOn(explorer, "Create Ticket").PerformClick()
+
+        Assert.Equal({True, False, False}, okStates)
+    End Sub
+
+    <Fact>
     Public Sub SubjectListsFollowTheFileOrderOfTheSubjectsFileSetting()
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllText(file, "<AvailableSubjectsList><Subject>A</Subject><Subtype>S1</Subtype><Category>C1</Category>" &
