@@ -85,10 +85,11 @@ Error_Renamed:
 
         If Not newRecipients Is Nothing Then
             ' Picks are appended to what is already listed, not swapped in. Text holds the shown
-            ' names and Tag holds the matching addresses, both split by "; ".
+            ' names and Tag holds the matching addresses, both split by "; "; Tag's addresses are
+            ' dropped once Text has been cleared.
             If newRecipients.Count > 0 Then
                 newlyListed = txtEmailTo.Text
-                newlyListedBy = CStr(txtEmailTo.Tag)
+                If newlyListed <> "" Then newlyListedBy = CStr(txtEmailTo.Tag)
             End If
 
             For i = 1 To newRecipients.Count

@@ -70,6 +70,15 @@ Public Class PageTests
         Assert.Equal("Ann; Bob; carol@example.org", emailTo.Text)
         Assert.Equal("ann@example.org; bob@example.org; carol@example.org", emailTo.Tag)
         Assert.True(dialog.Page.Dirty)
+
+        emailTo.Text = ""
+        Answer(Sub(book)
+                   book.Controls("txtTo").Text = "Dan <dan@example.org>"
+                   book.AcceptButton.PerformClick()
+               End Sub)
+        choose.PerformClick()
+        Assert.Equal("Dan", emailTo.Text)
+        Assert.Equal("dan@example.org", emailTo.Tag)
     End Sub
 
     <Fact>
