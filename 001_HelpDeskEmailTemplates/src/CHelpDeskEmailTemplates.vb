@@ -148,7 +148,7 @@ modErr:
         xdoc.Load(location)
         line = 6
         Dim found As XmlNodeList = xdoc.GetElementsByTagName("AvailableSubjectsList")
-        If found IsNot Nothing Then
+        If found.Count > 0 Then
             Dim element As XmlNode = found(0)
             child = element.FirstChild
 

@@ -41,6 +41,7 @@ Public Class CHelpDeskTypes
 
             Dim sr As New System.IO.StreamReader(DataSource)
             Dim xmlData As String = sr.ReadToEnd
+            sr.Close()
 
             'Read, store, and do a partial parse of the XML.
             m_xml = New XmlDocument
@@ -66,7 +67,7 @@ modErr:
 
     ''' <summary>
     ''' Built once and cached, so later calls return the same collection, even after InitializeXML
-    ''' reloads the file. Returns Nothing on error.
+    ''' reloads the file. Returns Nothing on error, and the next call builds it again.
     ''' </summary>
     Public Function GetSubjects() As StringCollection
         On Error GoTo modErr
@@ -100,6 +101,7 @@ modErr:
         Return m_subjectList
 
 modErr:
+        m_subjectList = Nothing
         CYSUtil.YSUtil_MsgBox("Error occurred at line " & line & ".  Reason: " & Err.Description, , m_section & ".GetSubjects")
         Exit Function
     End Function
