@@ -32,7 +32,7 @@ Partial Public Class UC1
     ''' refreshed either way.
     ''' </summary>
     Private Sub SetDirty()
-        On Error GoTo Error_Renamed
+        On Error GoTo modErr
         If Not m_initializing Then
             m_isDirty = True
             If Not m_host Is Nothing Then
@@ -41,11 +41,11 @@ Partial Public Class UC1
         End If
         RefreshErrorState()
         Exit Sub
-Error_Renamed:
+modErr:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, , "HelpDeskEmailTemplates.SetDirty")
     End Sub
 
-    Private Sub chkAllowEmptyEmail_CheckStateChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAllowEmptyEmail.CheckStateChanged
+    Private Sub chkAllowEmptyEmail_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAllowEmptyEmail.CheckStateChanged
         SetDirty()
     End Sub
 
@@ -68,14 +68,14 @@ Error_Renamed:
     Private Sub cmdTo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTo.Click
         Dim i As Integer
         Dim newlyListed As String
-        Dim newlyListedBy As String
+        Dim newlyListedAddresses As String
         Dim Recipient As Global.Redemption.SafeRecipient
         Dim newRecipients As Global.Redemption.SafeRecipients
         Dim thisOLMapiUtils As Global.Redemption.MAPIUtils
 
 
         newlyListed = ""
-        newlyListedBy = ""
+        newlyListedAddresses = ""
         thisOLMapiUtils = CreateObject("SSOutlook.SSMAPIUtils")
         With thisOLMapiUtils
             ' Returns the picked recipients, or Nothing; language strings 9 and 10 are passed
@@ -89,7 +89,7 @@ Error_Renamed:
             ' dropped once Text has been cleared.
             If newRecipients.Count > 0 Then
                 newlyListed = txtEmailTo.Text
-                If newlyListed <> "" Then newlyListedBy = CStr(txtEmailTo.Tag)
+                If newlyListed <> "" Then newlyListedAddresses = CStr(txtEmailTo.Tag)
             End If
 
             For i = 1 To newRecipients.Count
@@ -98,24 +98,24 @@ Error_Renamed:
                 ' lists stay in step entry for entry.
                 If newlyListed <> "" Then
                     newlyListed = newlyListed & "; "
-                    newlyListedBy = newlyListedBy & "; "
+                    newlyListedAddresses = newlyListedAddresses & "; "
                 End If
                 ' A recipient with no display name shows its address instead. Example: Text "A"
                 ' with Tag "addrA", then picking B (addrB) and an unnamed addrC gives Text "A; B;
                 ' addrC" and Tag "addrA; addrB; addrC".
                 If Recipient.Name <> "" Then
                     newlyListed = newlyListed & Recipient.Name
-                    newlyListedBy = newlyListedBy & Recipient.Address
+                    newlyListedAddresses = newlyListedAddresses & Recipient.Address
                 Else
                     newlyListed = newlyListed & Recipient.Address
-                    newlyListedBy = newlyListedBy & Recipient.Address
+                    newlyListedAddresses = newlyListedAddresses & Recipient.Address
                 End If
                 Recipient = Nothing
             Next i
 
             If newRecipients.Count > 0 Then
                 txtEmailTo.Text = newlyListed
-                txtEmailTo.Tag = newlyListedBy
+                txtEmailTo.Tag = newlyListedAddresses
             End If
 
             newRecipients = Nothing
@@ -152,7 +152,7 @@ Error_Renamed:
 
     Private Sub UserControl_Terminate()
         ' No local variables are set in this property page to registry
-        On Error GoTo Error_Renamed
+        On Error GoTo modErr
 
         m_helpTexts = Nothing
 
@@ -166,7 +166,7 @@ Error_Renamed:
         m_host = Nothing
 
         Exit Sub
-Error_Renamed:
+modErr:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, , "HelpDeskEmailTemplates.Terminate")
     End Sub
 
@@ -214,28 +214,28 @@ Error_Renamed:
     End Sub
 
     Public Sub LoadValues()
-        On Error GoTo Error_Renamed
-        Dim intFilterColumn As Integer
+        On Error GoTo modErr
+        Dim line As Integer
         Dim defaultToList As String
-        intFilterColumn = 2
+        line = 2
         defaultToList = GetSetting(YSUtil_GetAppTitle, m_section, "EmailTo", "Not Found")
-        intFilterColumn = 4
+        line = 4
         ' On first use both recipient keys are created empty, so Text and Tag start out as a
         ' matching pair.
         If defaultToList = "Not Found" Then
             Call SaveSetting(YSUtil_GetAppTitle, m_section, "EmailTo", "")
             Call SaveSetting(YSUtil_GetAppTitle, m_section, "EmailToRecips", "")
         End If
-        intFilterColumn = 6
+        line = 6
         txtEmailTo.Text = GetSetting(YSUtil_GetAppTitle, m_section, "EmailTo", "")
-        intFilterColumn = 8
+        line = 8
         txtEmailTo.Tag = GetSetting(YSUtil_GetAppTitle, m_section, "EmailToRecips", "")
 
-        intFilterColumn = 10
+        line = 10
         ' The first error jumps to the handler, so any fields after it keep their designer values.
         chkAllowEmptyEmail.CheckState = CInt(GetSetting(YSUtil_GetAppTitle, m_section, "AllowEmptyEmail", "1"))
 
-        intFilterColumn = 12
+        line = 12
         txtTabName.Text = GetSetting(YSUtil_GetAppTitle, m_section, "TabName", "Help Desk")
         If Not m_host Is Nothing Then
             Dim OLapp As Outlook.Application
@@ -249,17 +249,17 @@ Error_Renamed:
             OLapp = Nothing
         End If
 
-        intFilterColumn = 28
+        line = 28
         txtButtonText.Text = GetSetting(YSUtil_GetAppTitle, m_section, "ButtonName", "Create Ticket")
 
-        intFilterColumn = 32
+        line = 32
         Dim DefaultSubjectsFile As String
         DefaultSubjectsFile = YSUtil_GetAppDataFolder() & "HelpDeskEmailSubjects.xml"
         ' The folder and file name are joined with nothing added between them.
         txtSubjectsXML.Text = GetSetting(YSUtil_GetAppTitle, m_section, "SubjectsXMLFile", DefaultSubjectsFile)
 
         Exit Sub
-Error_Renamed:
+modErr:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, , "HelpDeskEmailTemplates.LoadValues")
     End Sub
 
@@ -316,7 +316,7 @@ Error_Renamed:
     Private Sub cmdChooseXMLFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChooseXMLFile.Click
         Dim chooserRes As System.Windows.Forms.DialogResult
 
-        On Error GoTo Error_Renamed
+        On Error GoTo modErr
 
         OpenFileDialog1.Multiselect = False
         OpenFileDialog1.InitialDirectory = YSUtil_GetAppDataFolder()
@@ -334,7 +334,7 @@ Error_Renamed:
         End If
 
         Exit Sub
-Error_Renamed:
+modErr:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, "HelpDeskEmailTemplates.cmdChooseXMLFile")
 
     End Sub
