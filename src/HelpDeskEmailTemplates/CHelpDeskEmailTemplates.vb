@@ -31,7 +31,7 @@ Public Class CHelpDeskEmailTemplates
     Private m_engine As IEngineAPI
 
     Private m_availableSubjects As Collection
-    Private Sub Class_Terminate_Renamed()
+    Private Sub Class_Terminate()
         m_engine = Nothing
     End Sub
 
@@ -120,7 +120,7 @@ modErr:
         On Error GoTo modErr
         'this sub ensures that the XML has been set up enough in XML that I can start parsing it
         Dim line As Integer = 2
-        Dim lastAttributeValue As String
+        Dim childText As String
         Dim child As XmlNode
         Dim subjectToAdd As String
 
@@ -156,19 +156,19 @@ modErr:
             ' over by the name check.
             Do Until child Is Nothing
                 line = 8
-                lastAttributeValue = child.InnerText
+                childText = child.InnerText
                 If child.LocalName = "Subject" Then
 
                     'if it starts with CDATA or cdata, strip it off
-                    If lastAttributeValue.StartsWith("CDATA") Or lastAttributeValue.StartsWith("cdata") Then
+                    If childText.StartsWith("CDATA") Or childText.StartsWith("cdata") Then
                         ' Drops the six-character prefix and the last character, e.g.
                         ' "CDATA[Printer]" becomes "Printer". This also accepts lower-case
                         ' "cdata", unlike StripXML in CHelpDeskTypes, so the two can give
                         ' different text for the same node.
-                        subjectToAdd = lastAttributeValue.Remove(0, 6)
+                        subjectToAdd = childText.Remove(0, 6)
                         subjectToAdd = subjectToAdd.Remove(Len(subjectToAdd) - 1, 1)
                     Else
-                        subjectToAdd = lastAttributeValue
+                        subjectToAdd = childText
 
                     End If
 
@@ -281,7 +281,7 @@ modErr:
         theSubject = chooseSubjectForm.ShowIt(theType, theCategory)
         chooseSubjectForm = Nothing
 
-        Dim by As String
+        Dim emailTo As String
         If theSubject <> "" Then
             'boilerplate code to create a new message in Outlook
 
@@ -289,8 +289,8 @@ modErr:
             itm = m_engine.olApp.CreateItem(Microsoft.Office.Interop.Outlook.OlItemType.olMailItem)
             ' There is no default address; without an EmailTo value the recipient added is an
             ' empty string.
-            by = GetSetting(CYSUtil.YSUtil_GetAppTitle, m_section, "EmailTo", "")
-            itm.Recipients.Add(by)
+            emailTo = GetSetting(CYSUtil.YSUtil_GetAppTitle, m_section, "EmailTo", "")
+            itm.Recipients.Add(emailTo)
             itm.Subject = theSubject
             ' The body is written only when a subtype was chosen, and a category appears only
             ' together with a subtype. Example: subtype "Hardware" with no category gives
