@@ -18,7 +18,7 @@ Public Class frmChooseSubject
 
 
         Dim selections As System.Collections.Specialized.StringCollection
-        Dim subtype As Integer
+        Dim subject As Integer
 
         ' OK stays off until a choice that needs nothing more is made.
         cmdOK.Enabled = False
@@ -27,10 +27,10 @@ Public Class frmChooseSubject
 
         selections = m_helpDeskTypes.GetSubjects()
         ' StringCollection is zero-based: loop value 1 reads index 0.
-        For subtype = 1 To selections.Count
-            cboSubject.AddItem(selections.Item(subtype - 1))
+        For subject = 1 To selections.Count
+            cboSubject.AddItem(selections.Item(subject - 1))
 
-        Next subtype
+        Next subject
 
 
         Exit Sub
@@ -49,10 +49,9 @@ Err_handler:
         m_helpDeskTypes = New CHelpDeskTypes
         m_helpDeskTypes.InitializeXML()
 
-        Dim response As MsgBoxResult = ShowDialog()
+        Dim response As System.Windows.Forms.DialogResult = ShowDialog()
 
-        ' DialogResult.OK and MsgBoxResult.Ok both have the value 1, so this comparison holds.
-        If response = MsgBoxResult.Ok Then
+        If response = System.Windows.Forms.DialogResult.OK Then
             ShowIt = cboSubject.Text
             ' These placeholders must match the Text set in the designer. A category is read only
             ' when a subtype was picked, and arguments not assigned keep the caller's values.
