@@ -2,7 +2,7 @@ Imports System.IO
 Imports HelpDeskEmailTemplates
 Imports SperryEngine
 
-''' <summary>Jobs 1 to 6: the module as the engine stand-in starts and drives it.</summary>
+''' <summary>The module as the engine stand-in starts and drives it.</summary>
 Public Class ModuleTests
     Inherits JobTest
 

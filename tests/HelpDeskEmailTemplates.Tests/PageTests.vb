@@ -1,6 +1,6 @@
 Imports SperryEngine
 
-''' <summary>Jobs 7 to 14: the property page as the engine stand-in's options dialog hosts it.</summary>
+''' <summary>The property page as the engine stand-in's options dialog hosts it.</summary>
 Public Class PageTests
     Inherits JobTest
 
